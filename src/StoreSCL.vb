@@ -1,0 +1,22 @@
+Public Class StoreSCL
+
+    Public Sub StoreBackupToSCLFile(ByVal FF As FlamesFile)
+
+        Dim scl As String = FF.FFSCLFilePath
+        Dim bac As String = Application.StartupPath & "\Backup1.scl.bac"
+
+        ' The backup is read in full before either delete, so a failed read leaves both files in
+        ' place.
+        Dim wholeFile As String = IO.File.ReadAllText(bac)
+
+        IO.File.Delete(scl)
+        IO.File.Delete(bac)
+
+        Dim sw As IO.StreamWriter = IO.File.CreateText(scl)
+        sw.WriteLine(wholeFile)
+        sw.Flush()
+        sw.Close()
+
+    End Sub
+
+End Class
