@@ -390,11 +390,11 @@ Public Class FFMng
         Dim sr As IO.StreamReader = IO.File.OpenText(Application.StartupPath & "\BackUp1.scl.bac")
         Dim currLine As String
 
-        For i = 0 To 9
+        For i = 0 To 10
             currLine = sr.ReadLine()
         Next
 
-        ' Success only means the tenth line of the backup holds the new MAXSECS entry; the show
+        ' Success only means the eleventh line of the backup holds the new MAXSECS entry; the show
         ' file itself is never written.
         If currLine = "MAXSECS:" & FF.FFMaximumSeconds.ToString Then
             success = True
@@ -408,8 +408,8 @@ Public Class FFMng
     Private Function getLines(ByVal FF As FlamesFile) As String()
         Dim cLineRd As String
         Dim sr As IO.StreamReader = IO.File.OpenText(FF.FFSCLFilePath)
-        ' Lines past TotalCues * 7 + 16 are dropped, and reading stops at the first empty line.
-        Dim lines(FF.FFTotalCues * 7 + 16) As String
+        ' Lines past TotalCues * 8 + 16 are dropped, and reading stops at the first empty line.
+        Dim lines(FF.FFTotalCues * 8 + 16) As String
 
 
         For i = 0 To lines.Length - 1
@@ -418,8 +418,8 @@ Public Class FFMng
             lines(i) = cLineRd
         Next
 
-        ' The tenth line is replaced whatever it held.
-        lines(9) = "MAXSECS:" & FF.FFMaximumSeconds.ToString
+        ' The eleventh line is replaced whatever it held.
+        lines(10) = "MAXSECS:" & FF.FFMaximumSeconds.ToString
 
         sr.Close()
 

@@ -82,6 +82,14 @@ Public Class FlameCodes
         Return ReturnValues
     End Function
 
+    Public Function getChannels(ByVal code As String) As String
+        Return getChannelsFromCode(code)
+    End Function
+
+    Public Function getYellowCode(ByVal code As String) As String
+        Return convertColorToYellowCode(code)
+    End Function
+
     Function isGroupCode(ByVal code As String) As Boolean
         Dim returnvalues As Boolean = False
         ' The tags match anywhere in the code and case-sensitively, so "rd" is not a group code.

@@ -1241,6 +1241,11 @@ Public Class RenriRex
         End If
     End Sub
 
+    Private Sub TCommCon_Tick(sender As Object, e As System.EventArgs) Handles TCommCon.Tick
+        ' A widget that stops answering leaves the window as disconnecting does.
+        If Not pCommPortCon.checkCommPortCon() Then BConnection_Click(sender, e)
+    End Sub
+
     Private Sub PBMinimize_Click(sender As System.Object, e As System.EventArgs) Handles PBMinimize.Click
         If Me.WindowState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Normal
