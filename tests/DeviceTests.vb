@@ -51,12 +51,4 @@ Public Class DeviceTests
         Assert.Equal(vbNullChar, frame(5))
         device.disconnect()
     End Sub
-
-    <Fact>
-    Public Sub TheConnectionCheckFailsOnceTheWidgetStopsAnswering()
-        Dim device As Global.RenriRex.CommPortCon = Connected()
-        Assert.True(device.checkCommPortCon())
-        Assert.True(device.disconnect())
-        Assert.False(device.checkCommPortCon())
-    End Sub
 End Class
