@@ -156,12 +156,16 @@ As Integer
         If Firmware_VersionH = Nothing Or Firmware_VersionL = Nothing Or BreakTime = Nothing Or FrameRate = Nothing Or MarkAfterBreak = Nothing Then : Return False : End If
         finalConnection()
         If Not FT_Status = FT_OK Then : Return False : End If
+        COMMPortconn = True
         Return True
     End Function
+    ''' <summary>
+    ''' Returns whether the widget is still connected, so True means the close failed.
+    ''' </summary>
     Public Function disconnect() As Boolean
         disconnectDevice()
-        If Not FT_Status = FT_OK Then : Return False : End If
-        Return True
+        COMMPortconn = Not FT_Status = FT_OK
+        Return COMMPortconn
     End Function
     Private Sub getDeviceCount()
         FT_Status = FT_GetNumberOfDevices(DeviceCount, vbNullChar, FT_LIST_NUMBER_ONLY)

@@ -408,8 +408,9 @@ Public Class FFMng
     Private Function getLines(ByVal FF As FlamesFile) As String()
         Dim cLineRd As String
         Dim sr As IO.StreamReader = IO.File.OpenText(FF.FFSCLFilePath)
-        ' Lines past TotalCues * 8 + 16 are dropped, and reading stops at the first empty line.
-        Dim lines(FF.FFTotalCues * 8 + 16) As String
+        ' There is room for every line of the file, joined cues included, and reading stops at
+        ' the first empty line.
+        Dim lines(IO.File.ReadAllLines(FF.FFSCLFilePath).Length) As String
 
 
         For i = 0 To lines.Length - 1

@@ -570,7 +570,7 @@ Public Class RenriRex
         ' folded into hours; the hour field is always "00".
         Dim NCseconds As Integer = Int(NCmilliseconds / 1000) Mod 60
         Dim NCminutes As Integer = Int(NCmilliseconds / 60000)
-        Dim NCmillis As Integer = NCmilliseconds Mod 100
+        Dim NCmillis As Integer = (NCmilliseconds Mod 1000) \ 10
         If NCseconds >= 0 And NCseconds <= 9 Then
             secondsout = "0" & NCseconds.ToString
         Else
@@ -606,7 +606,7 @@ Public Class RenriRex
         End If
         Dim remainingSeconds As Integer = Int(remainingMilliseconds / 1000) Mod 60
         Dim remainingMinutes As Integer = Int(remainingMilliseconds / 60000)
-        Dim cdmillis As Integer = remainingMilliseconds Mod 100
+        Dim cdmillis As Integer = (remainingMilliseconds Mod 1000) \ 10
         If remainingSeconds >= 0 And remainingSeconds <= 9 Then
             secondsout = "0" & remainingSeconds.ToString
         Else
@@ -670,7 +670,7 @@ Public Class RenriRex
         End If
         Dim NCPMseconds As Integer = Int(NCPMmilliseconds / 1000) Mod 60
         Dim NCPMminutes As Integer = Int(NCPMmilliseconds / 60000)
-        Dim NCPMmillis As Integer = NCPMmilliseconds Mod 100
+        Dim NCPMmillis As Integer = (NCPMmilliseconds Mod 1000) \ 10
 
         If NCPMseconds >= 0 And NCPMseconds <= 9 Then
             secondsout = "0" & NCPMseconds.ToString
@@ -783,6 +783,8 @@ Public Class RenriRex
             End If
             LState.Text = "Playing"
             StartMusic = True
+            ' Cue times are checked at the 1 ms pace from the moment the music starts.
+            TFiringFlames.Interval = 1
             ' Cue messages are taken from index 1 onward. This is the only place the message index
             ' is reset, so each fresh countdown starts the show from the first cue.
             ActFiringCueMsgCount = 1
@@ -922,7 +924,7 @@ Public Class RenriRex
             BSafe.Enabled = False
             DGVNotFiredCues.ScrollBars = ScrollBars.None
             ' Resuming keeps the countdown value and the cue indexes. Only a fresh Fire reloads
-            ' countdownBS from the file and clears StartMusic.
+            ' countdownBS from the file, clears StartMusic and rewinds the displayed cue.
             If paused Then
                 If StartMusic = True Then
                     arrangeChorTimerIncrement()
@@ -938,6 +940,8 @@ Public Class RenriRex
                 countdownBS = FF.FFTimeBeforeStarting
                 LShotClock.Text = "00:00:00.00"
                 StartMusic = False
+                EndChoreography = False
+                ActFiringCueCount = 1
             End If
         ElseIf BFire.Text = "Stop" Then
             If BConnection.Text = "Connected" Then
@@ -967,6 +971,8 @@ Public Class RenriRex
     End Sub
     Private Sub arrangeChorTimerIncrement()
         Dim cuenext As CueFiring = cues(ActFiringCueMsgCount)
+        ' After the last cue there is no next one to wait for.
+        If cuenext Is Nothing Then Exit Sub
         ' This is the gap in milliseconds between the playback position and the next cue, taken as
         ' a magnitude. At 10.2 s against a cue at 12000 it gives 1800; at 12.5 s it gives 500.
         Dim incr As Integer = CInt(player.Ctlcontrols.currentPosition * 1000)

@@ -88,15 +88,20 @@ Public Class ConsoleTests
     <Fact>
     Public Sub UsbProConnectsWithTheDevicesInfoAndDisconnects()
         Dim main As Form = MainWithShow()
-        Raise(main, "BConnection_Click")
-        Assert.Equal("Connected", Member(main, "BConnection").Text)
-        Assert.True(Member(main, "TCommCon").Enabled)
         Dim info As ListBox = Member(main, "LBUSBInfo")
-        Assert.Equal({"1", "12345678", "1.44", "40", "9", "1"}, info.Items.Cast(Of String).Skip(6))
+        For run = 1 To 2
+            Raise(main, "BConnection_Click")
+            Assert.Equal("Connected", Member(main, "BConnection").Text)
+            Assert.True(Member(main, "TCommCon").Enabled)
+            Assert.True(info.Visible)
+            Assert.Equal({"1", "12345678", "1.44", "40", "9", "1"}, info.Items.Cast(Of String).Skip(6))
 
-        Raise(main, "BConnection_Click")
-        Assert.Equal("Not Connected", Member(main, "BConnection").Text)
-        Assert.False(info.Visible)
+            ' Disconnect closes the widget: its message goes out and the handle answers no more.
+            Assert.Equal({"label 10 length 1"}, DeviceLog(Sub() Raise(main, "BConnection_Click")))
+            Assert.Equal("Not Connected", Member(main, "BConnection").Text)
+            Assert.False(info.Visible)
+            Assert.False(Member(main, "pCommPortCon").checkCommPortCon())
+        Next
     End Sub
 
     <Fact>
@@ -173,6 +178,8 @@ Public Class ConsoleTests
         Assert.Equal(40, player.settings.volume)
         Raise(main, "PBSound_Click")
         Assert.Equal(0, player.settings.volume)
+        ' Under Mono a picture box takes no new image while it still loads the last one.
+        PumpUntil(Function() False, 100)
         Raise(main, "PBSound_Click")
         Assert.Equal(20, player.settings.volume)
     End Sub
@@ -204,21 +211,51 @@ Public Class ConsoleTests
         Dim main As Form = MainWithShow()
         Raise(main, "BConnection_Click")
         Raise(main, "BSafe_Click")
-        Dim log As String() = DeviceLog(
-            Sub()
-                Raise(main, "BFire_Click")
-                PumpUntil(Function() Member(main, "BFire").Text = "Fire", 10000)
-            End Sub)
+        ' The second Fire follows a show that ended by itself, with no Stop between them.
+        For run = 1 To 2
+            Dim log As String() = DeviceLog(
+                Sub()
+                    Raise(main, "BFire_Click")
+                    PumpUntil(Function() Member(main, "BFire").Text = "Fire", 10000)
+                End Sub)
 
-        Assert.Equal(9, Frames(log))
-        Assert.Equal("Stopped", Member(main, "LState").Text)
-        Assert.Null(Member(main, "DGVNotFiredCues").DataSource)
-        Assert.Equal(5, CType(Member(main, "DGVFiredCues").DataSource, DataTable).Rows.Count)
+            Assert.Equal(9, Frames(log))
+            Assert.Equal("Stopped", Member(main, "LState").Text)
+            Assert.Null(Member(main, "DGVNotFiredCues").DataSource)
+            Assert.Equal(5, CType(Member(main, "DGVFiredCues").DataSource, DataTable).Rows.Count)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ACueInTheMusicsFirstSecondFiresAtItsTime()
+        Dim path As String = CopyOfShow()
+        IO.File.WriteAllText(path, IO.File.ReadAllText(path).Replace("TIMES:1500,", "TIMES:300,"))
+        Dim main As Form = MainWithShow(path)
+        Raise(main, "BConnection_Click")
+        Raise(main, "BSafe_Click")
+        Raise(main, "BFire_Click")
+        PumpUntil(Function() Member(main, "DGVFiringCue").DataSource IsNot Nothing, 5000)
+        Assert.InRange(CDbl(Member(main, "player").Ctlcontrols.currentPosition), 0.3, 0.4)
+    End Sub
+
+    <Fact>
+    Public Sub TheClocksShowHundredthsOfASecond()
+        Dim main As Form = MainWithShow()
+        Raise(main, "BSafe_Click")
+        Raise(main, "BFire_Click")
+        PumpUntil(Function() Member(main, "StartMusic"), 5000)
+        Raise(main, "BPause_Click")
+        Member(main, "player").Ctlcontrols.currentPosition = 1.346
+        PumpUntil(Function() False, 100)
+        Assert.Equal("00:00:01.34", Member(main, "LTimeSource").Text)
+        Assert.Equal("00:00:01.34", Member(main, "LShotClock").Text)
+        Assert.Equal("00:00:01.65", Member(main, "LRemaining").Text)
     End Sub
 
     <Fact>
     Public Sub PauseHoldsTheShowAndStopRewindsIt()
         Dim main As Form = MainWithShow()
+        Raise(main, "BConnection_Click")
         Raise(main, "BSafe_Click")
         Raise(main, "BFire_Click")
         PumpUntil(Function() Member(main, "DGVFiringCue").DataSource IsNot Nothing, 5000)
@@ -236,6 +273,19 @@ Public Class ConsoleTests
         Raise(main, "BFire_Click")
         Assert.Equal("00:00:00.00", Member(main, "LShotClock").Text)
         Assert.Equal(6, CType(Member(main, "DGVNotFiredCues").DataSource, DataTable).Rows.Count)
+
+        ' Paused after the last cue, the show resumes and plays on to the end of its music.
+        Dim log As String() = DeviceLog(
+            Sub()
+                Raise(main, "BFire_Click")
+                PumpUntil(Function() Member(main, "EndChoreography"), 5000)
+                Raise(main, "BPause_Click")
+                Raise(main, "BFire_Click")
+                Assert.Equal("Playing", Member(main, "player").status)
+                PumpUntil(Function() Member(main, "LState").Text = "Stopped", 3000)
+            End Sub)
+        Assert.Equal("Stopped", Member(main, "LState").Text)
+        Assert.Equal(9, Frames(log))
     End Sub
 
     <Fact>

@@ -73,17 +73,21 @@ Public Class ShowTests
 
     <Fact>
     Public Sub SavingTheMaximumRewritesOnlyThatLineOfTheShowFile()
+        ' With RED_1 and YEL_1 at one time too, two pairs of cues are joined on open.
         Dim path As String = CopyOfShow()
+        IO.File.WriteAllText(path, IO.File.ReadAllText(path).Replace("TIMES:1700,", "TIMES:1500,"))
+        Dim expected As String() = IO.File.ReadAllLines(path)
+        expected(10) = "MAXSECS:12"
         Dim FF As Global.RenriRex.FlamesFile = OpenShow(path)(0)
         FF.FFMaximumSeconds = "12"
 
         Assert.True(New Global.RenriRex.Controler().saveMaxSecs(FF))
         Call New Global.RenriRex.StoreSCL().StoreBackupToSCLFile(FF)
 
-        Dim reopened As Global.RenriRex.FlamesFile = OpenShow(path)(0)
-        Assert.Equal("12", reopened.FFMaximumSeconds)
-        Assert.Equal("data/show.wav", reopened.FFMusicFile)
-        Assert.Equal(FF.FFTotalCues, reopened.FFTotalCues)
-        Assert.Equal("Last", reopened.FFCueList(reopened.FFTotalCues - 1).CueName)
+        Dim saved As String() = IO.File.ReadAllLines(path)
+        Assert.Equal(expected, saved.Take(expected.Length))
+        Assert.All(saved.Skip(expected.Length), Sub(line) Assert.Equal("", line))
+        Dim names = Function(F As Global.RenriRex.FlamesFile) F.getCuesDataSet()(1).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))).ToArray()
+        Assert.Equal(names(FF), names(OpenShow(path)(0)))
     End Sub
 End Class
