@@ -524,9 +524,6 @@ Public Class RenriRex
 
     Private Sub TFiringFlames_Tick(sender As Object, e As System.EventArgs) Handles TFiringFlames.Tick
         If StartMusic = True Then
-            ' This switches from the 1000 ms countdown pace to the shortest interval, so cue times
-            ' are checked as often as the Windows Forms timer allows.
-            TFiringFlames.Interval = 1
             TimeSource()
             RemainingClockCD()
             ShotClock()
@@ -783,7 +780,9 @@ Public Class RenriRex
             End If
             LState.Text = "Playing"
             StartMusic = True
-            ' Cue times are checked at the 1 ms pace from the moment the music starts.
+            ' This switches from the 1000 ms countdown pace to the shortest interval, so cue times
+            ' are checked as often as the Windows Forms timer allows from the moment the music
+            ' starts.
             TFiringFlames.Interval = 1
             ' Cue messages are taken from index 1 onward. This is the only place the message index
             ' is reset, so each fresh countdown starts the show from the first cue.
