@@ -56,7 +56,7 @@ Public Class Choreography
             Return cuesJoined
         End Get
         Set(ByVal Value As Integer())
-            ReDim Value(1)
+            ReDim cuesJoined(1)
         End Set
 
     End Property
@@ -266,18 +266,18 @@ Public Class Choreography
     ''' <summary>
     ''' CFFiringTime is the gap to the previous cue, and the first cue is measured from 0. For
     ''' example, times 100, 250 and 400 give 100, 150 and 150. The loop stops at the first empty
-    ''' slot.
+    ''' slot, which is the first slot when there is no cue.
     ''' </summary>
     Private Sub AddFiringTimes()
 
         For i = 1 To cues.Length - 1
+            If cues(i) Is Nothing Then
+                Exit For
+            End If
             If i = 1 Then
                 cues(i).CFFiringTime = cues(i).CFTime
 
             Else
-                If cues(i) Is Nothing Then
-                    Exit For
-                End If
                 cues(i).CFFiringTime = cues(i).CFTime - (cues(i - 1).CFTime)
             End If
         Next

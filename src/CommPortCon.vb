@@ -36,8 +36,8 @@ As Integer
     Private dmxdata(512) As Byte
     Private blackout As Boolean
     ''' <summary>
-    ''' ReadTimeOut is also the wait in SendReciveMsg between writing and reading, so lowering it
-    ''' shortens the time a reply has to arrive.
+    ''' ReadTimeOut is also the first wait in SendReciveMsg between writing and reading, so lowering
+    ''' it shortens the time a reply has to start arriving.
     ''' </summary>
     Private ReadTimeOut As Integer = 10
     Private WriteTimeout As Integer = 10
@@ -143,19 +143,21 @@ As Integer
 
         getDeviceCount()
         If DeviceCount = 0 Then : Return False : End If
+        ' Once connectDevice has run, a failed step closes the handle again, as resetDevice does,
+        ' so the device is not held and the next try can open it.
         connectDevice()
-        If Not FT_Status = FT_OK Then : Return False : End If
+        If Not FT_Status = FT_OK Then : FT_Close(FT_Handle) : Return False : End If
         getSerialNumber()
-        If Not FT_Status = FT_OK Then : Return False : End If
+        If Not FT_Status = FT_OK Then : FT_Close(FT_Handle) : Return False : End If
         ' In VB, comparing a String with Nothing by = treats Nothing as "", so an empty serial
         ' also fails here.
-        If serial = Nothing Then : Return False : End If
+        If serial = Nothing Then : FT_Close(FT_Handle) : Return False : End If
         getCFGInfo()
         ' The same rule applies here: a field left "" because the reply was too short makes the
         ' connection fail.
-        If Firmware_VersionH = Nothing Or Firmware_VersionL = Nothing Or BreakTime = Nothing Or FrameRate = Nothing Or MarkAfterBreak = Nothing Then : Return False : End If
+        If Firmware_VersionH = Nothing Or Firmware_VersionL = Nothing Or BreakTime = Nothing Or FrameRate = Nothing Or MarkAfterBreak = Nothing Then : FT_Close(FT_Handle) : Return False : End If
         finalConnection()
-        If Not FT_Status = FT_OK Then : Return False : End If
+        If Not FT_Status = FT_OK Then : FT_Close(FT_Handle) : Return False : End If
         COMMPortconn = True
         Return True
     End Function
@@ -409,13 +411,20 @@ As Integer
             Return Nothing
         End If
 
-        ' The reply must be queued within ReadTimeOut milliseconds. Bytes that arrive later stay
-        ' in the queue and are read as the start of the next reply.
+        ' The chip passes received bytes on only when its latency timer runs out, so a reply can
+        ' still be arriving after ReadTimeOut. The queue is read once a further FT_Latency
+        ' milliseconds bring no more bytes.
         System.Threading.Thread.Sleep(ReadTimeOut)
-        FT_Status = FT_GetQueueStatus(FT_Handle, FT_RxQ_Bytes)
-        If Not FT_Status = FT_OK Then
-            Return Nothing
-        End If
+        Dim RxQ_Before As Integer
+        FT_RxQ_Bytes = 0
+        Do
+            RxQ_Before = FT_RxQ_Bytes
+            System.Threading.Thread.Sleep(FT_Latency)
+            FT_Status = FT_GetQueueStatus(FT_Handle, FT_RxQ_Bytes)
+            If Not FT_Status = FT_OK Then
+                Return Nothing
+            End If
+        Loop While FT_RxQ_Bytes > RxQ_Before
         ' The buffer has one extra space of room, and Trim removes it along with the padding.
         Checking_RecivedData = Space(FT_RxQ_Bytes + 1)
         FT_Status = FT_Read_String(FT_Handle, Checking_RecivedData, FT_RxQ_Bytes, CatchSend)

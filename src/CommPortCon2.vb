@@ -140,6 +140,8 @@ Public Class CommPortCon2
             End If
             index = index - 1
         End While
+        ' The probe leaves an answering port open, so the port is closed here.
+        If objMSComm.PortOpen Then objMSComm.PortOpen() = False
         If pb_connected Then
             COMMPortconn = True
         Else
@@ -180,7 +182,6 @@ Public Class CommPortCon2
 
     Private Function ConnectionDMX(ByVal PortNumber As Integer, ByVal connect As Boolean) As Boolean
         Dim pstr_input As String
-        Dim windex As Long
         Dim DMXCon As Boolean
 
         DMXCon = False
@@ -199,9 +200,10 @@ Public Class CommPortCon2
         pstr_input = objMSComm.Input()
         Send_Serial_Request_Packet()
         System.Threading.Thread.Sleep(1000) ' wait for 1 sec
-        If objMSComm.InBufferCount > 0 Then
-            windex = Recieve_Packet(objMSComm.Input)
-        Else
+        ' Only the reply to the request counts. A port without it holds no widget and is closed
+        ' again, so the next port number can be tried.
+        If objMSComm.InBufferCount = 0 OrElse Recieve_Packet(objMSComm.Input) <> 10 Then
+            objMSComm.PortOpen() = False
             Return False
         End If
 
@@ -209,9 +211,8 @@ Public Class CommPortCon2
 
         Send_CFG_Request_Packet()
         System.Threading.Thread.Sleep(1000) ' wait for 1 sec
-        If objMSComm.InBufferCount > 0 Then
-            windex = Recieve_Packet(objMSComm.Input)
-        Else
+        If objMSComm.InBufferCount = 0 OrElse Recieve_Packet(objMSComm.Input) <> 3 Then
+            objMSComm.PortOpen() = False
             Return False
         End If
 
@@ -303,7 +304,7 @@ Public Class CommPortCon2
         Next
         strtext = buf.ToCharArray()
 
-        For l = i To Len(buf)
+        For l = 1 To Len(buf)
             If Mid(buf, l, 1) = EOM Then
                 ' Keeps characters up to and including the first E7 found.
                 buf = New String(strtext, 0, l)

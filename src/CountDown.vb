@@ -22,9 +22,10 @@ Public Class CountDown
             hr = timer.Hour
             min = timer.Minute()
             seg = timer.Second
-            ' The fraction is read as milliseconds. ".50" gives 500, not 50.
-            mil = timer.Millisecond
-            Timer1.Interval = 1000
+            ' The fraction is kept in hundredths, so ".50" gives 50, and each tick takes one
+            ' hundredth off.
+            mil = timer.Millisecond \ 10
+            Timer1.Interval = 10
             Timer1.Start()
             ' Start stays disabled while counting. Only Reset re-enables it, and the next Start
             ' reloads every field from the text.
@@ -88,17 +89,18 @@ Public Class CountDown
             hr = hr - 1
         End If
 
-        ' This second pass borrows again in the same tick when the first pass left seg at 0.
-        If seg = 0 And min > 0 Then
+        ' A minute or an hour is borrowed only when everything below it is used up, and the first
+        ' pass has then borrowed already, so these passes never take time off a second time.
+        If seg = 0 And mil = 0 And min > 0 Then
             min = min - 1
             seg = 59
-        ElseIf seg = 0 And min = 0 And hr > 0 Then
+        ElseIf seg = 0 And mil = 0 And min = 0 And hr > 0 Then
             seg = 59
             min = 59
             hr = hr - 1
         End If
 
-        If min = 0 And hr > 0 Then
+        If min = 0 And seg = 0 And mil = 0 And hr > 0 Then
             min = 59
             hr = hr - 1
         End If

@@ -221,7 +221,8 @@ Public Class CueFiring
         Return "ID: " & ID.ToString & _
                 " Name: " & Name & _
                 " Time: " & time.ToString & _
-                " Firing Time: " & firingTime.ToString
+                " Firing Time: " & firingTime.ToString & _
+                " Channels: " & cadena
 
     End Function
 

@@ -25,17 +25,21 @@ Public Class FlameCodes
 
         ReturnValue = ""
         cn.Open()
-        cmd = New System.Data.OleDb.OleDbCommand("select channels from Flame where code=?", cn)
-        ' Jet binds parameters by position, not name; Nothing is sent as an empty string.
-        cmd.Parameters.AddWithValue("@code", If(code, ""))
+        ' The connection is closed even when the query fails, so the next call can open it again.
+        Try
+            cmd = New System.Data.OleDb.OleDbCommand("select channels from Flame where code=?", cn)
+            ' Jet binds parameters by position, not name; Nothing is sent as an empty string.
+            cmd.Parameters.AddWithValue("@code", If(code, ""))
 
-        rd = cmd.ExecuteReader
+            rd = cmd.ExecuteReader
 
-        ' If several rows match, the last one wins; no match returns "".
-        While rd.Read()
-            ReturnValue = rd.GetString(0)
-        End While
-        cn.Close()
+            ' If several rows match, the last one wins; no match returns "".
+            While rd.Read()
+                ReturnValue = rd.GetString(0)
+            End While
+        Finally
+            cn.Close()
+        End Try
         Return ReturnValue
 
     End Function
@@ -46,15 +50,18 @@ Public Class FlameCodes
         Dim ReturnValue As String = ""
 
         cn.Open()
-        cmd = New System.Data.OleDb.OleDbCommand("select yellowCode from Flame where code=?", cn)
-        cmd.Parameters.AddWithValue("@code", If(code, ""))
+        Try
+            cmd = New System.Data.OleDb.OleDbCommand("select yellowCode from Flame where code=?", cn)
+            cmd.Parameters.AddWithValue("@code", If(code, ""))
 
-        rd = cmd.ExecuteReader
+            rd = cmd.ExecuteReader
 
-        While rd.Read()
-            ReturnValue = rd.GetString(0)
-        End While
-        cn.Close()
+            While rd.Read()
+                ReturnValue = rd.GetString(0)
+            End While
+        Finally
+            cn.Close()
+        End Try
         Return ReturnValue
 
     End Function
@@ -68,17 +75,20 @@ Public Class FlameCodes
 
 
         cn.Open()
-        counter = 0
-        cmd = New System.Data.OleDb.OleDbCommand("select code from Flame where code=?", cn)
-        cmd.Parameters.AddWithValue("@code", If(code, ""))
+        Try
+            counter = 0
+            cmd = New System.Data.OleDb.OleDbCommand("select code from Flame where code=?", cn)
+            cmd.Parameters.AddWithValue("@code", If(code, ""))
 
-        rd = cmd.ExecuteReader
+            rd = cmd.ExecuteReader
 
-        While rd.Read()
-            ReturnValues(counter) = rd.GetString(0)
-            counter = counter + 1
-        End While
-        cn.Close()
+            While rd.Read()
+                ReturnValues(counter) = rd.GetString(0)
+                counter = counter + 1
+            End While
+        Finally
+            cn.Close()
+        End Try
         Return ReturnValues
     End Function
 

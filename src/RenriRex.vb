@@ -113,6 +113,7 @@ Public Class RenriRex
         player.Size = New System.Drawing.Size(0, 0)
         player.TabIndex = 1
         Panel1.Controls.Add(player)
+        player.EndInit()
         pControler = New Controler
         LTitle.Text = ""
         LDate.Text = ""
@@ -159,6 +160,7 @@ Public Class RenriRex
         Dim sr As StreamReader = File.OpenText(OpenFD.FileName)
 
         Dim str As String = sr.ReadToEnd()
+        sr.Close()
         Panel1.Visible = True
         Dim returnedObjects() As Object
         ' Element 0 is the FlamesFile and element 1 the Choreography.
@@ -166,6 +168,8 @@ Public Class RenriRex
         FF = DirectCast((returnedObjects(0)), FlamesFile)
         If FF.FFType = "Lights" Then
             SecondsCountToolStripMenuItem.Enabled = False
+        Else
+            SecondsCountToolStripMenuItem.Enabled = True
         End If
         Chor = DirectCast((returnedObjects(1)), Choreography)
 
@@ -802,10 +806,11 @@ Public Class RenriRex
                 SlidderTack.Value = 0
             Else
                 ' There is one step per 1000 ms tick, so time counts seconds of preview playback.
-                ' Reaching the slider maximum ends the preview.
+                ' Reaching the slider maximum ends the preview, and so does the step past a slider
+                ' dragged to its end.
                 time = time + 1
-                SlidderTack.Value = (time)
-                If time = SlidderTack.Maximum Then
+                SlidderTack.Value = Math.Min(time, SlidderTack.Maximum)
+                If time >= SlidderTack.Maximum Then
                     Timer1.Stop()
                     time = 0
                     SlidderTack.Value = 0
@@ -826,6 +831,7 @@ Public Class RenriRex
         Dim s As String = player.Ctlcontrols.currentPositionString
         If Not StartMusic = True Then
             LTimeRemaining.Text = s
+            LTimeRemaining.Visible = True
         Else
             LTimeRemaining.Visible = False
         End If
@@ -922,7 +928,7 @@ Public Class RenriRex
             BSafe.BackColor = Color.Salmon
             BSafe.Enabled = False
             DGVNotFiredCues.ScrollBars = ScrollBars.None
-            ' Resuming keeps the countdown value and the cue indexes. Only a fresh Fire reloads
+            ' Resuming keeps the countdown value and the cue indexes, where a fresh Fire reloads
             ' countdownBS from the file, clears StartMusic and rewinds the displayed cue.
             If paused Then
                 If StartMusic = True Then
@@ -932,6 +938,7 @@ Public Class RenriRex
                 Else
                     TFiringFlames.Interval = 1000
                     TFiringFlames.Start()
+                    paused = False
                 End If
             Else
                 TFiringFlames.Interval = 1000
@@ -947,10 +954,12 @@ Public Class RenriRex
                 TCommCon.Interval = 1000
                 TCommCon.Start()
             End If
-            ' Stop rewinds the displayed cue to 1 and rebuilds the grids from the file. The
-            ' message index is rewound when the next countdown ends.
+            ' Stop rewinds the displayed cue to 1 and rebuilds the grids from the file, and hands
+            ' the preview slider back to the music player. The message index is rewound when the
+            ' next countdown ends.
             EndChoreography = False
             ActFiringCueCount = 1
+            StartMusic = False
             BFire.Text = "Fire"
             BFire.BackColor = Color.Red
             BPause.ForeColor = Color.Black

@@ -82,7 +82,7 @@ Public Class SecsCount
         Dim i As Integer = 0
 
         'fill tables
-        For i = 0 To data.Length - 1
+        For i = 0 To data.Length / 3 - 1
 
             ' Rows are written from index 0 without gaps, so the first empty code marks the end.
             If data(i, 0) Is Nothing Then Exit For
@@ -409,7 +409,7 @@ Public Class SecsCount
     ''' <summary>
     ''' Collects distinct codes from the cue names, splitting comma-separated names into separate
     ''' codes, and stops at the first empty cue slot. With no cues the result is Nothing. Sets
-    ''' TotalRows.
+    ''' TotalRows one past the last code written.
     ''' </summary>
     Private Function getFlameCodes(ByVal cues() As Cue) As String()
 
@@ -418,7 +418,13 @@ Public Class SecsCount
 
         If cues.Length - 1 <> -1 Then
 
-            ReDim codes(cues.Length - 1)
+            ' One slot for each cue slot and one more for each comma, so every piece of a joined
+            ' name fits.
+            Dim pieces As Integer = cues.Length
+            For Each c As Cue In cues
+                If c IsNot Nothing Then pieces += c.CueName.Split(","c).Length - 1
+            Next
+            ReDim codes(pieces - 1)
             row = 0
 
             For k = 0 To cues.Length - 1
@@ -432,7 +438,7 @@ Public Class SecsCount
                     row = TotalRows - 1
                 ElseIf isIncluded(codes, cues(k).CueName) = False Then
                     codes(row) = cues(k).CueName
-                    TotalRows = row - 1
+                    TotalRows = row + 1
                 End If
                 row += 1
 
@@ -731,8 +737,8 @@ Public Class SecsCount
     End Function
 
     ''' <summary>
-    ''' Returns True only if the ninth line of the file reads "MAXSECS:" followed by the current
-    ''' maximum. A file shorter than nine lines gives False.
+    ''' Returns True only if the eleventh line of the file reads "MAXSECS:" followed by the current
+    ''' maximum, the line that FFMng reads it from.
     ''' </summary>
     Function saveMaxSecs(ByVal FF As FlamesFile) As Boolean
 
@@ -743,7 +749,7 @@ Public Class SecsCount
 
         Dim sr As IO.StreamReader = IO.File.OpenText(FF.FFSCLFilePath)
 
-        For glob As Integer = 0 To 8
+        For glob As Integer = 0 To 10
             s = sr.ReadLine
         Next
 
@@ -757,29 +763,31 @@ Public Class SecsCount
     End Function
 
     ''' <summary>
-    ''' OpenOrCreate creates the file when it is missing, so the OpenText that follows in
-    ''' saveMaxSecs finds it. Opening for Write with OpenOrCreate does not truncate, so bytes past
-    ''' those written stay in place.
+    ''' Reads every line of the file, replaces the eleventh with the maximum and writes them all
+    ''' back over the file, which Create empties first.
     ''' </summary>
     Private Sub getLines(ByVal FF As FlamesFile)
 
         Dim streamRead As IO.FileStream = New IO.FileStream(FF.FFSCLFilePath, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
         Dim readerFile As New System.IO.StreamReader(streamRead)
 
-        Dim allData((FF.FFTotalCues * 7) + 16) As String
+        Dim allData(IO.File.ReadAllLines(FF.FFSCLFilePath).Length - 1) As String
         Dim s As String
 
-        s = readerFile.ReadLine
-        allData(9) = "MAXSECS:" & FF.FFMaximumSeconds.ToString
+        For glob As Integer = 0 To allData.Length - 1
+            allData(glob) = readerFile.ReadLine
+        Next
+        allData(10) = "MAXSECS:" & FF.FFMaximumSeconds.ToString
 
         readerFile.Close()
         streamRead.Close()
 
-        streamRead = New IO.FileStream(FF.FFSCLFilePath, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+        streamRead = New IO.FileStream(FF.FFSCLFilePath, IO.FileMode.Create, IO.FileAccess.Write)
         Dim writerFile As New System.IO.StreamWriter(streamRead)
 
-        writerFile.WriteLine()
-        writerFile.WriteLine()
+        For Each s In allData
+            writerFile.WriteLine(s)
+        Next
 
         writerFile.Flush()
         writerFile.Close()

@@ -6,16 +6,17 @@ Public Class StoreSCL
         Dim bac As String = Application.StartupPath & "\Backup1.scl.bac"
 
         ' The backup is read in full before either delete, so a failed read leaves both files in
-        ' place.
+        ' place, and it is deleted only once the show file is written again, so a failed write
+        ' leaves it.
         Dim wholeFile As String = IO.File.ReadAllText(bac)
 
         IO.File.Delete(scl)
-        IO.File.Delete(bac)
 
         Dim sw As IO.StreamWriter = IO.File.CreateText(scl)
         sw.WriteLine(wholeFile)
         sw.Flush()
         sw.Close()
+        IO.File.Delete(bac)
 
     End Sub
 

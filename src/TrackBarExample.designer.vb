@@ -42,6 +42,7 @@ Partial Class TrackBarExample
         '
         'BStart
         '
+        Me.BStart.Enabled = False
         Me.BStart.Location = New System.Drawing.Point(84, 177)
         Me.BStart.Name = "BStart"
         Me.BStart.Size = New System.Drawing.Size(75, 23)

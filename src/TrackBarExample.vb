@@ -21,6 +21,7 @@ Public Class TrackBarExample
         Me.player.TabIndex = 1
 
         Me.Controls.Add(player)
+        CType(Me.player, System.ComponentModel.ISupportInitialize).EndInit()
     End Sub
 
 
@@ -45,9 +46,10 @@ Public Class TrackBarExample
         LState.Text = "Ready"
         LMusicFileName.Text = player.currentMedia.name
 
-        ' The panel is disabled in the designer, so the player controls stay inert until a file
-        ' has been loaded here.
+        ' The panel and Start are disabled in the designer, so the player controls stay inert
+        ' until a file has been loaded here.
         PMusicPlayer.Enabled = True
+        BStart.Enabled = True
 
     End Sub
 
@@ -60,7 +62,10 @@ Public Class TrackBarExample
         Timer1.Start()
         LTimeRemaining.Text = "00:00"
 
-        timer = Convert.ToDateTime(player.currentMedia.durationString)
+        ' Under an hour the duration reads minutes and seconds only, so its hours are put in front.
+        Dim duration As String = player.currentMedia.durationString
+        If duration.Split(":"c).Length = 2 Then duration = "00:" & duration
+        timer = Convert.ToDateTime(duration)
         hr = timer.Hour
         min = timer.Minute
         seg = timer.Second
@@ -108,9 +113,10 @@ Public Class TrackBarExample
         ' every tick.
         If player.status = "Stopped" Or player.status = "Paused" Then
         Else
+            ' A bar dragged to its end leaves time there, so the step past it stops the bar too.
             time = time + 1
-            TrackBar1.Value = time
-            If time = TrackBar1.Maximum Then
+            TrackBar1.Value = Math.Min(time, TrackBar1.Maximum)
+            If time >= TrackBar1.Maximum Then
                 Timer1.Stop()
                 time = 0
                 TrackBar1.Value = 0
@@ -167,7 +173,8 @@ Public Class TrackBarExample
             min = 59
             hr = hr - 1
         End If
-        If min = 0 And hr > 0 Then
+        ' An hour is borrowed only when the minutes and seconds are both used up.
+        If min = 0 And seg = 0 And hr > 0 Then
             min = 59
             hr = hr - 1
         End If

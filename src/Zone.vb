@@ -12,8 +12,8 @@ Public Class Zone
         Me.ID = id
         Me.ChannelsCode = channelsCode
 
-        ' Allocates Length + 1 slots, and the last slot stays Nothing.
-        ReDim Channels(channelsCode.Length)
+        ' One slot for each code.
+        ReDim Channels(channelsCode.Length - 1)
         TotalChannels = 0
         While TotalChannels < channelsCode.Length
 

@@ -3,7 +3,9 @@
  * machines that have neither. It answers CommPortCon's calls as the widget would: the serial
  * number request (label 10) and the parameters request (label 3) get their replies, a DMX frame
  * (label 6) gets none. Each message is logged as "label L length N" to the file named by the
- * environment variable FTD2XX_LOG, when it is set.
+ * environment variable FTD2XX_LOG, when it is set. With FTD2XX_REPLY_DELAY set to a number of
+ * milliseconds, a reply reaches the read queue only that long after its request, as it does
+ * behind the chip's latency timer.
  *
  * Mono hands a VB String buffer over as UTF-8, up to its first zero character, so a DMX frame
  * arrives as its header alone (the zero start code cuts it): this stand-in never sees channel
@@ -13,6 +15,7 @@
 #include <stdlib.h>
 #include <string.h>
 #include <stdint.h>
+#include <time.h>
 
 #define FT_OK 0
 #define FT_INVALID_HANDLE 1
@@ -23,6 +26,19 @@
 static int opened;
 static unsigned char queue[64];
 static int queued;
+static double ready_at; /* when the queued reply can be read, in ms of the monotonic clock */
+
+static double now_ms(void)
+{
+    struct timespec t;
+    clock_gettime(CLOCK_MONOTONIC, &t);
+    return t.tv_sec * 1000.0 + t.tv_nsec / 1e6;
+}
+
+static int readable(void)
+{
+    return now_ms() >= ready_at ? queued : 0;
+}
 
 static void queue_byte(unsigned char b)
 {
@@ -43,6 +59,8 @@ static void reply(unsigned char label, const unsigned char *data, int length)
     for (int i = 0; i < length; i++)
         queue_byte(data[i]);
     queue_byte(0xE7);
+    const char *delay = getenv("FTD2XX_REPLY_DELAY");
+    ready_at = now_ms() + (delay ? atof(delay) : 0);
 }
 
 int FT_ListDevices(void *arg1, char *arg2, unsigned int flags)
@@ -126,13 +144,13 @@ int FT_Write(int handle, const char *buffer, int size, int *written)
 
 int FT_GetQueueStatus(int handle, int *rxBytes)
 {
-    *rxBytes = queued;
+    *rxBytes = readable();
     return check(handle);
 }
 
 int FT_Read(int handle, char *buffer, int size, int *returned)
 {
-    int n = size < queued ? size : queued;
+    int n = size < readable() ? size : readable();
 
     if (check(handle) != FT_OK)
         return FT_INVALID_HANDLE;

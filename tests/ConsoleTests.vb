@@ -182,6 +182,40 @@ Public Class ConsoleTests
         PumpUntil(Function() False, 100)
         Raise(main, "PBSound_Click")
         Assert.Equal(20, player.settings.volume)
+
+        ' The slider dragged to its end ends the preview at the next step, here before the new
+        ' music's length has replaced the last one's.
+        dialog.FileName = LongMusicFile
+        Raise(main, "OpenFMusicD_FileOk", New CancelEventArgs)
+        PumpUntil(Function() False, 100)
+        Raise(main, "PBPlay_Click")
+        track.Value = track.Maximum
+        Raise(main, "SlidderTrack_Scroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, track.Value))
+        PumpUntil(Function() False, 100)
+        Raise(main, "TimerEventProcessor")
+        Assert.Equal(0, track.Value)
+        Assert.False(Member(main, "Timer1").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub AfterAStoppedShowThePreviewShowsItsTimeAndSliderAgain()
+        Dim main As Form = MainWithShow()
+        Dim track As Object = Member(main, "SlidderTack")
+        ' The preview's clock runs on through the show, which hides the preview's time.
+        Raise(main, "PBPlay_Click")
+        PumpUntil(Function() False, 100)
+        Raise(main, "PBStop_Click")
+        Raise(main, "BSafe_Click")
+        Raise(main, "BFire_Click")
+        PumpUntil(Function() Not Member(main, "LTimeRemaining").Visible, 5000)
+        Assert.False(Member(main, "LTimeRemaining").Visible)
+
+        Raise(main, "BFire_Click")
+        Raise(main, "BSafe_Click")
+        Raise(main, "PBPlay_Click")
+        PumpUntil(Function() track.Value = 1, 3000)
+        Assert.Equal(1, track.Value)
+        Assert.True(Member(main, "LTimeRemaining").Visible)
     End Sub
 
     <Fact>
@@ -285,6 +319,21 @@ Public Class ConsoleTests
                 PumpUntil(Function() Member(main, "LState").Text = "Stopped", 3000)
             End Sub)
         Assert.Equal("Stopped", Member(main, "LState").Text)
+        Assert.Equal(9, Frames(log))
+
+        ' Paused in the countdown and resumed, the show is stopped; the next Fire counts down afresh.
+        Raise(main, "BFire_Click")
+        Raise(main, "BPause_Click")
+        Raise(main, "BFire_Click")
+        PumpUntil(Function() Member(main, "StartMusic"), 5000)
+        Raise(main, "BFire_Click")
+        log = DeviceLog(
+            Sub()
+                Raise(main, "BFire_Click")
+                PumpUntil(Function() Member(main, "LRemaining").Text <> "00:00:00.00", 3000)
+                Assert.Equal("-00:00:01.00", Member(main, "LRemaining").Text)
+                PumpUntil(Function() Member(main, "BFire").Text = "Fire", 10000)
+            End Sub)
         Assert.Equal(9, Frames(log))
     End Sub
 

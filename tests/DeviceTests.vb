@@ -27,6 +27,26 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub ALateReplyIsWaitedForAndAFailedConnectLetsTheWidgetGo()
+        Dim device As New Global.RenriRex.CommPortCon
+        Try
+            ' Beyond the chip's latency the replies are missed, and the widget's handle is closed.
+            Environment.SetEnvironmentVariable("FTD2XX_REPLY_DELAY", "100")
+            Assert.False(device.connect())
+            Environment.SetEnvironmentVariable("FTD2XX_REPLY_DELAY", Nothing)
+            Assert.False(device.checkCommPortCon())
+
+            ' Within it, the replies are waited for.
+            Environment.SetEnvironmentVariable("FTD2XX_REPLY_DELAY", "18")
+            Assert.True(device.connect())
+            Assert.Equal("12345678", device.FTDSerial)
+        Finally
+            Environment.SetEnvironmentVariable("FTD2XX_REPLY_DELAY", Nothing)
+            device.disconnect()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ACueGoesOutAsOneFrameOfItsChannelsAndBlackoutSendsZeros()
         Dim device As Global.RenriRex.CommPortCon = Connected()
         Dim cue As New Global.RenriRex.CueFiring(1, "RED_1", 100, {1, 5, 0}, {255, 128, 0})

@@ -10,6 +10,10 @@ Imports System.ComponentModel
 Module Fixtures
     Public ReadOnly ShowFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "show.scl")
     Public ReadOnly MusicFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "show.wav")
+    ''' <summary>
+    ''' The example show's music, 12 s long.
+    ''' </summary>
+    Public ReadOnly LongMusicFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "demo.wav")
     Private Const Members As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
     Sub New()
@@ -30,6 +34,21 @@ Module Fixtures
         IO.Directory.CreateDirectory(dir)
         IO.File.Copy(ShowFile, IO.Path.Combine(dir, "show.scl"))
         Return IO.Path.Combine(dir, "show.scl")
+    End Function
+
+    ''' <summary>
+    ''' A show file with the test show's header and a block for each cue given as
+    ''' "times|name|channels", with no closing separator.
+    ''' </summary>
+    Public Function ShowOf(ByVal ParamArray cues As String()) As String
+        Dim path As String = CopyOfShow()
+        Dim lines As New List(Of String)(IO.File.ReadAllLines(path).Take(16))
+        For i = 0 To cues.Length - 1
+            Dim f As String() = cues(i).Split("|"c)
+            lines.AddRange({"'" & New String("*"c, 70), "CUE:" & (i + 2), "TYPE:Flame", "FUNCTION:1", "TIMES:" & f(0), "NAME:" & f(1), "NOTE:", "CHAN:" & f(2)})
+        Next
+        IO.File.WriteAllLines(path, lines)
+        Return path
     End Function
 
     Public Function OpenShow(ByVal path As String) As Object()

@@ -29,6 +29,10 @@ Public Class ShowTests
         Assert.Equal(255, firings(4).CFMsg(3))
         Assert.Equal(255, firings(4).CFMsg(5))
         Assert.True(firings(5).CFstop)
+
+        ' A show with no cue before Last opens with no firing.
+        Chor = OpenShow(ShowOf("2500,0,0,|Last|"))(1)
+        Assert.All(Chor.ChorCues, Sub(cf) Assert.Null(cf))
     End Sub
 
     <Fact>
@@ -69,6 +73,11 @@ Public Class ShowTests
         Assert.Equal(1, pControler.areFlamesOverMaximumTime(FF))
         FF.FFMaximumSeconds = "0.2"
         Assert.Equal(2, pControler.areFlamesOverMaximumTime(FF))
+
+        ' Every code of a cue that names several, and the single code after it, get their rows.
+        FF = OpenShow(ShowOf("1000,0,0.5,|RED_1,YEL_1,GRN_1|1a255,2a255,3a255,", "2000,0,0.2,|BLU_1|4a255,"))(0)
+        report = pControler.createReport(FF).Tables(0)
+        Assert.Equal({"BLU_1", "GRN_1", "RED_1", "YEL_1"}, report.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("FlameCode"))).OrderBy(Function(c) c))
     End Sub
 
     <Fact>
@@ -89,5 +98,14 @@ Public Class ShowTests
         Assert.All(saved.Skip(expected.Length), Sub(line) Assert.Equal("", line))
         Dim names = Function(F As Global.RenriRex.FlamesFile) F.getCuesDataSet()(1).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))).ToArray()
         Assert.Equal(names(FF), names(OpenShow(path)(0)))
+
+        ' SecsCount saves the maximum into the show file itself, on the same line.
+        path = CopyOfShow()
+        expected = IO.File.ReadAllLines(path)
+        expected(10) = "MAXSECS:12"
+        FF = OpenShow(path)(0)
+        FF.FFMaximumSeconds = "12"
+        Assert.True(New Global.RenriRex.SecsCount(FF).saveMaxSecs(FF))
+        Assert.Equal(expected, IO.File.ReadAllLines(path))
     End Sub
 End Class
