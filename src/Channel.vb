@@ -113,45 +113,45 @@ Public Class Channel
     End Function
 
     Private Function IsYellowColor() As Boolean
-        Dim isRed As Boolean = False
+        Dim isYellow As Boolean = False
         Dim i As Integer
-        Dim chaRed As Integer() = New Integer(51) {2, 6, 10, 14, 18, 22, 26, 30, 34, 38, 42, 46, 50, 54, 58, 62, 66, 70, 74, 78, 82, 86, 90, 94, 98, 102, 106, 110, 114, 118, 122, 126, 130, 134, 138, 142, 146, 150, 154, 158, 162, 166, 170, 174, 178, 182, 186, 190, 194, 198, 202, 206}
-        For i = 0 To chaRed.Length - 1
-            If chaRed(i) = Me.ID Then
-                isRed = True
+        Dim chaYellow As Integer() = New Integer(51) {2, 6, 10, 14, 18, 22, 26, 30, 34, 38, 42, 46, 50, 54, 58, 62, 66, 70, 74, 78, 82, 86, 90, 94, 98, 102, 106, 110, 114, 118, 122, 126, 130, 134, 138, 142, 146, 150, 154, 158, 162, 166, 170, 174, 178, 182, 186, 190, 194, 198, 202, 206}
+        For i = 0 To chaYellow.Length - 1
+            If chaYellow(i) = Me.ID Then
+                isYellow = True
 
             End If
         Next
 
-        Return isRed
+        Return isYellow
     End Function
 
     Private Function IsGreenColor() As Boolean
-        Dim isRed As Boolean = False
+        Dim isGreen As Boolean = False
         Dim i As Integer
-        Dim chaRed As Integer() = New Integer(51) {3, 7, 11, 15, 19, 23, 27, 31, 35, 39, 43, 47, 51, 55, 59, 63, 67, 71, 75, 79, 83, 87, 91, 95, 99, 103, 107, 111, 115, 119, 123, 127, 131, 135, 139, 143, 147, 151, 155, 159, 163, 167, 171, 175, 179, 183, 187, 191, 195, 199, 203, 207}
-        For i = 0 To chaRed.Length - 1
-            If chaRed(i) = Me.ID Then
-                isRed = True
+        Dim chaGreen As Integer() = New Integer(51) {3, 7, 11, 15, 19, 23, 27, 31, 35, 39, 43, 47, 51, 55, 59, 63, 67, 71, 75, 79, 83, 87, 91, 95, 99, 103, 107, 111, 115, 119, 123, 127, 131, 135, 139, 143, 147, 151, 155, 159, 163, 167, 171, 175, 179, 183, 187, 191, 195, 199, 203, 207}
+        For i = 0 To chaGreen.Length - 1
+            If chaGreen(i) = Me.ID Then
+                isGreen = True
 
             End If
         Next
 
-        Return isRed
+        Return isGreen
     End Function
 
     Private Function IsBlueColor() As Boolean
-        Dim isRed As Boolean = False
+        Dim isBlue As Boolean = False
         Dim i As Integer
-        Dim chaRed As Integer() = New Integer(51) {4, 8, 12, 16, 20, 24, 28, 32, 36, 40, 44, 48, 52, 56, 60, 64, 68, 72, 76, 80, 84, 88, 92, 96, 100, 104, 108, 112, 116, 120, 124, 128, 132, 136, 140, 144, 148, 152, 156, 160, 164, 168, 172, 176, 180, 184, 188, 192, 196, 200, 204, 208}
-        For i = 0 To chaRed.Length - 1
-            If chaRed(i) = Me.ID Then
-                isRed = True
+        Dim chaBlue As Integer() = New Integer(51) {4, 8, 12, 16, 20, 24, 28, 32, 36, 40, 44, 48, 52, 56, 60, 64, 68, 72, 76, 80, 84, 88, 92, 96, 100, 104, 108, 112, 116, 120, 124, 128, 132, 136, 140, 144, 148, 152, 156, 160, 164, 168, 172, 176, 180, 184, 188, 192, 196, 200, 204, 208}
+        For i = 0 To chaBlue.Length - 1
+            If chaBlue(i) = Me.ID Then
+                isBlue = True
 
             End If
         Next
 
-        Return isRed
+        Return isBlue
     End Function
 
 End Class

@@ -255,8 +255,8 @@ As Integer
     ''' </summary>
     Private Sub disconnectDevice()
         Dim FTmsg As String = "~" & vbLf & Chr(&H1) & vbNullChar & vbNullChar & Chr(&HE7)
-        Dim testing_RecivedData As String
-        testing_RecivedData = SendReciveMsg(FTmsg)
+        Dim receivedData As String
+        receivedData = SendReciveMsg(FTmsg)
         FT_Status = FT_Close(FT_Handle)
         If Not FT_Status = FT_OK Then
             Exit Sub
@@ -268,22 +268,22 @@ As Integer
     ''' </summary>
     Public Sub getSerialNumber()
         Dim FTmsg As String = "~" & vbLf & Chr(&H1) & vbNullChar & vbNullChar & Chr(&HE7)
-        Dim testing_RecivedData As String
-        testing_RecivedData = SendReciveMsg(FTmsg)
-        If testing_RecivedData Is Nothing Then Exit Sub
-        Dim text() As Char = testing_RecivedData.ToCharArray
+        Dim receivedData As String
+        receivedData = SendReciveMsg(FTmsg)
+        If receivedData Is Nothing Then Exit Sub
+        Dim text() As Char = receivedData.ToCharArray
         Dim temp, s1, s2, s3, s4 As String
         ' ToHex leaves a trailing space, so it is trimmed before the "0" padding.
-        temp = "0" & Trim(ToHex(Mid(testing_RecivedData, 8, 1)))
+        temp = "0" & Trim(ToHex(Mid(receivedData, 8, 1)))
         text = temp.ToCharArray
         s1 = FromRightToLeftText(text, text.Length - 1, 2)
-        temp = "0" & Trim(ToHex(Mid(testing_RecivedData, 7, 1)))
+        temp = "0" & Trim(ToHex(Mid(receivedData, 7, 1)))
         text = temp.ToCharArray
         s2 = FromRightToLeftText(text, text.Length - 1, 2)
-        temp = "0" & Trim(ToHex(Mid(testing_RecivedData, 6, 1)))
+        temp = "0" & Trim(ToHex(Mid(receivedData, 6, 1)))
         text = temp.ToCharArray
         s3 = FromRightToLeftText(text, text.Length - 1, 2)
-        temp = "0" & Trim(ToHex(Mid(testing_RecivedData, 5, 1)))
+        temp = "0" & Trim(ToHex(Mid(receivedData, 5, 1)))
         text = temp.ToCharArray
         s4 = FromRightToLeftText(text, text.Length - 1, 2)
         serial = s1 & s2 & s3 & s4
@@ -294,16 +294,16 @@ As Integer
     ''' </summary>
     Private Sub getCFGInfo()
         Dim FTmsg As String = "~" & Chr(&H3) & Chr(&H2) & vbNullChar & vbNullChar & vbNullChar & Chr(&HE7)
-        Dim testing_RecivedData As String
-        testing_RecivedData = SendReciveMsg(FTmsg)
-        If testing_RecivedData Is Nothing Then Exit Sub
-        Dim text() As Char = testing_RecivedData.ToCharArray
+        Dim receivedData As String
+        receivedData = SendReciveMsg(FTmsg)
+        If receivedData Is Nothing Then Exit Sub
+        Dim text() As Char = receivedData.ToCharArray
 
-        Firmware_VersionL = Mid(testing_RecivedData, 5, 1)
-        Firmware_VersionH = Mid(testing_RecivedData, 6, 1)
-        BreakTime = Mid(testing_RecivedData, 7, 1)
-        MarkAfterBreak = Mid(testing_RecivedData, 8, 1)
-        FrameRate = Mid(testing_RecivedData, 9, 1)
+        Firmware_VersionL = Mid(receivedData, 5, 1)
+        Firmware_VersionH = Mid(receivedData, 6, 1)
+        BreakTime = Mid(receivedData, 7, 1)
+        MarkAfterBreak = Mid(receivedData, 8, 1)
+        FrameRate = Mid(receivedData, 9, 1)
 
         If Firmware_VersionL <> "" Then
             Firmware_VersionL = Trim(Asc(Firmware_VersionL))
@@ -324,8 +324,8 @@ As Integer
     End Sub
     Private Sub finalConnection()
         Dim FTmsg As String = "~" & Chr(&H6) & Chr(&H1) & vbNullChar & vbNullChar & Chr(&HE7)
-        Dim testing_RecivedData As String
-        testing_RecivedData = SendReciveMsg(FTmsg)
+        Dim receivedData As String
+        receivedData = SendReciveMsg(FTmsg)
     End Sub
     ''' <summary>
     ''' Each character becomes its code in hex followed by a space, so "AB" gives "41 42 ". An empty
@@ -374,37 +374,37 @@ As Integer
     ''' 2 * 256 + 1, so the two length bytes are 1 and 2.
     ''' </summary>
     Public Function getDMXMsg() As String
-        Dim strTrim As String
+        Dim frame As String
         Dim intL, intSC As Integer
         Dim msgFC As String = vbNullChar
         Dim msgDMX As String = ""
-        Dim strFCCon As Integer
+        Dim intH As Integer
         For x As Integer = 1 To UBound(dmxdata)
             msgDMX &= Chr(dmxdata(x))
         Next
         intSC = Len(msgDMX) + 1
         ' Handles lengths up to 767. Because dmxdata always has 513 elements, this always gives
-        ' intL 1 and strFCCon 2.
+        ' intL 1 and intH 2.
         If intSC >= 256 Then
             intL = intSC - 256
-            strFCCon = 1
+            intH = 1
             If intL >= 256 Then
                 intL = intL - 256
-                strFCCon = 2
+                intH = 2
             End If
         Else
             intL = intSC
-            strFCCon = 0
+            intH = 0
         End If
-        strTrim = "~" & Chr(&H6) & Chr(intL) & Chr(strFCCon) & msgFC & msgDMX & Chr(&HE7)
-        Return strTrim
+        frame = "~" & Chr(&H6) & Chr(intL) & Chr(intH) & msgFC & msgDMX & Chr(&HE7)
+        Return frame
     End Function
     ''' <summary>
     ''' Returns Nothing on any driver failure and leaves the failing code in FT_Status. A reply with
     ''' no bytes gives "".
     ''' </summary>
     Private Function SendReciveMsg(ByVal msg As String) As String
-        Dim Checking_RecivedData As String
+        Dim receivedData As String
         Dim CatchSend As Integer
         FT_Status = FT_Write_String(FT_Handle, msg, msg.Length, CatchSend)
         If Not FT_Status = FT_OK Then
@@ -426,12 +426,12 @@ As Integer
             End If
         Loop While FT_RxQ_Bytes > RxQ_Before
         ' The buffer has one extra space of room, and Trim removes it along with the padding.
-        Checking_RecivedData = Space(FT_RxQ_Bytes + 1)
-        FT_Status = FT_Read_String(FT_Handle, Checking_RecivedData, FT_RxQ_Bytes, CatchSend)
+        receivedData = Space(FT_RxQ_Bytes + 1)
+        FT_Status = FT_Read_String(FT_Handle, receivedData, FT_RxQ_Bytes, CatchSend)
         If Not FT_Status = FT_OK Then
             Return Nothing
         End If
-        Return Trim(Checking_RecivedData)
+        Return Trim(receivedData)
     End Function
     Public Sub sendBlackout()
         For x As Integer = 1 To 512
@@ -463,10 +463,10 @@ As Integer
     ''' </summary>
     Public Function checkCommPortCon() As Boolean
         Try
-            Dim testing_RecivedData As String
+            Dim receivedData As String
             Dim msgtosend As String = "~" & Chr(&H3) & Chr(&H2) & vbNullChar & vbNullChar & vbNullChar & Chr(&HE7)
-            testing_RecivedData = SendReciveMsg(msgtosend)
-            If testing_RecivedData <> Nothing Then
+            receivedData = SendReciveMsg(msgtosend)
+            If receivedData <> Nothing Then
                 Return True
             Else
                 Return False

@@ -189,14 +189,14 @@ Public Class CueList
             If FF.FFCueList(k) Is Nothing Then
                 Exit For
             End If
-            Dim ccc() As Channel = FF.FFCueList(k).CueChannels
-            If Not ccc Is Nothing Then
-                For k4 = 0 To ccc.Length - 1
-                    If ccc(k4) Is Nothing Then
+            Dim channels() As Channel = FF.FFCueList(k).CueChannels
+            If Not channels Is Nothing Then
+                For k4 = 0 To channels.Length - 1
+                    If channels(k4) Is Nothing Then
                         Exit For
                     End If
                     ' ChanID counts from 1 while grid columns count from 0.
-                    paintCell(k3, ccc(k4).ChanID - 1, ccc(k4).ChanColor)
+                    paintCell(k3, channels(k4).ChanID - 1, channels(k4).ChanColor)
                 Next
                 k3 += 1
             End If

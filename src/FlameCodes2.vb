@@ -57,15 +57,15 @@ Public Class FlameCodes2
         Return channelCodes
     End Function
     Public Function isGroupCode(ByVal code As String) As Boolean
-        Dim truealse As Boolean = False
+        Dim isGroup As Boolean = False
         ' "BLU", "YEL" and "GRN" contain "BL", "YE" and "GR" and count here, but "RED" does not
         ' contain "RD".
         If code.Contains("RD") _
         Or code.Contains("BL") _
         Or code.Contains("YE") _
         Or code.Contains("GR") Then
-            truealse = True
+            isGroup = True
         End If
-        Return truealse
+        Return isGroup
     End Function
 End Class

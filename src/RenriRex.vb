@@ -41,28 +41,28 @@ Public Class RenriRex
         regularListViewMenu.Name = "regularListViewMenu"
         regularListViewMenu.Size = New System.Drawing.Size(183, 48)
         regularListViewMenu.ResumeLayout(False)
-        Dim millsOut As String
-        Dim minsOut As String
+        Dim hundredthsOut As String
+        Dim secondsOut As String
         ' NCPlusMinus is 0 at load, so the label starts as 00:00:00.00. This formatting mirrors
         ' LTimeOffset_MouseClick, and the two must stay in step.
-        Dim CDBseconds As Integer = NCPlusMinus
-        Dim CDBminutes As Integer = Int(CDBseconds / 100) Mod 60
-        Dim CDBmilliseconds As Integer
-        CDBmilliseconds = CDBseconds Mod 100
-        If CDBminutes >= 0 And CDBminutes <= 9 Then
-            minsOut = "0" & CDBminutes.ToString
+        Dim offset As Integer = NCPlusMinus
+        Dim offsetSeconds As Integer = Int(offset / 100) Mod 60
+        Dim offsetHundredths As Integer
+        offsetHundredths = offset Mod 100
+        If offsetSeconds >= 0 And offsetSeconds <= 9 Then
+            secondsOut = "0" & offsetSeconds.ToString
         Else
-            minsOut = CDBminutes.ToString
+            secondsOut = offsetSeconds.ToString
         End If
-        If CDBmilliseconds >= 0 And CDBmilliseconds <= 9 Then
-            millsOut = "0" & CDBmilliseconds.ToString
+        If offsetHundredths >= 0 And offsetHundredths <= 9 Then
+            hundredthsOut = "0" & offsetHundredths.ToString
         Else
-            millsOut = CDBmilliseconds.ToString
+            hundredthsOut = offsetHundredths.ToString
         End If
         If NCseconds > 59 Then
-            minsOut = CDBminutes - 60
+            secondsOut = offsetSeconds - 60
         End If
-        LTimeOffset.Text = "00:00:" + minsOut + "." + millsOut
+        LTimeOffset.Text = "00:00:" + secondsOut + "." + hundredthsOut
 
         LState.Text = ""
         LMusicFileName.Text = ""
@@ -556,8 +556,8 @@ Public Class RenriRex
     Dim CDBminutes As Integer
     Dim CDBhours As Integer
     Private Sub TimeSource()
-        Dim millsOut As String
-        Dim secondsout As String
+        Dim hundredthsOut As String
+        Dim secondsOut As String
         Dim minsOut As String
         NCmillisecondsD = player.Ctlcontrols.currentPosition
         NCmillisecondsD = NCmillisecondsD * 1000
@@ -571,32 +571,32 @@ Public Class RenriRex
         ' folded into hours; the hour field is always "00".
         Dim NCseconds As Integer = Int(NCmilliseconds / 1000) Mod 60
         Dim NCminutes As Integer = Int(NCmilliseconds / 60000)
-        Dim NCmillis As Integer = (NCmilliseconds Mod 1000) \ 10
+        Dim NChundredths As Integer = (NCmilliseconds Mod 1000) \ 10
         If NCseconds >= 0 And NCseconds <= 9 Then
-            secondsout = "0" & NCseconds.ToString
+            secondsOut = "0" & NCseconds.ToString
         Else
-            secondsout = NCseconds.ToString
+            secondsOut = NCseconds.ToString
         End If
         If NCminutes >= 0 And NCminutes <= 9 Then
             minsOut = "0" & NCminutes.ToString
         Else
             minsOut = NCminutes.ToString
         End If
-        If NCmillis >= 0 And NCmillis <= 9 Then
-            millsOut = "0" & NCmillis.ToString
+        If NChundredths >= 0 And NChundredths <= 9 Then
+            hundredthsOut = "0" & NChundredths.ToString
         Else
-            millsOut = NCmillis.ToString
+            hundredthsOut = NChundredths.ToString
         End If
         If Me.NCseconds > 59 Then
-            secondsout = NCseconds - 60
+            secondsOut = NCseconds - 60
             minsOut = NCminutes + 1
         End If
-        LTimeSource.Text = "00:" & minsOut & ":" & secondsout & "." & millsOut
+        LTimeSource.Text = "00:" & minsOut & ":" & secondsOut & "." & hundredthsOut
     End Sub
 
     Private Sub RemainingClockCD()
-        Dim millsOut As String
-        Dim secondsout As String
+        Dim hundredthsOut As String
+        Dim secondsOut As String
         Dim minsOut As String
         ' Remaining time is duration minus position, shown in the same format as the time source.
         CDmillisecondsD = player.currentMedia.duration - player.Ctlcontrols.currentPosition
@@ -607,32 +607,32 @@ Public Class RenriRex
         End If
         Dim remainingSeconds As Integer = Int(remainingMilliseconds / 1000) Mod 60
         Dim remainingMinutes As Integer = Int(remainingMilliseconds / 60000)
-        Dim cdmillis As Integer = (remainingMilliseconds Mod 1000) \ 10
+        Dim remainingHundredths As Integer = (remainingMilliseconds Mod 1000) \ 10
         If remainingSeconds >= 0 And remainingSeconds <= 9 Then
-            secondsout = "0" & remainingSeconds.ToString
+            secondsOut = "0" & remainingSeconds.ToString
         Else
-            secondsout = remainingSeconds.ToString
+            secondsOut = remainingSeconds.ToString
         End If
         If remainingMinutes >= 0 And remainingMinutes <= 9 Then
             minsOut = "0" & remainingMinutes.ToString
         Else
             minsOut = remainingMinutes.ToString
         End If
-        If cdmillis >= 0 And cdmillis <= 9 Then
-            millsOut = "0" & cdmillis.ToString
+        If remainingHundredths >= 0 And remainingHundredths <= 9 Then
+            hundredthsOut = "0" & remainingHundredths.ToString
         Else
-            millsOut = cdmillis.ToString
+            hundredthsOut = remainingHundredths.ToString
         End If
         If NCseconds > 59 Then
-            secondsout = remainingSeconds - 60
+            secondsOut = remainingSeconds - 60
             minsOut = remainingMinutes + 1
         End If
-        LRemaining.Text = "00:" & minsOut & ":" & secondsout & "." & millsOut
+        LRemaining.Text = "00:" & minsOut & ":" & secondsOut & "." & hundredthsOut
     End Sub
 
     Private Sub ShotClock()
-        Dim millsOut As String
-        Dim secondsout As String
+        Dim hundredthsOut As String
+        Dim secondsOut As String
         Dim minsOut As String
         NCPMmillisecondsD = player.Ctlcontrols.currentPosition
         NCPMmillisecondsD = NCPMmillisecondsD * 1000
@@ -671,29 +671,29 @@ Public Class RenriRex
         End If
         Dim NCPMseconds As Integer = Int(NCPMmilliseconds / 1000) Mod 60
         Dim NCPMminutes As Integer = Int(NCPMmilliseconds / 60000)
-        Dim NCPMmillis As Integer = (NCPMmilliseconds Mod 1000) \ 10
+        Dim NCPMhundredths As Integer = (NCPMmilliseconds Mod 1000) \ 10
 
         If NCPMseconds >= 0 And NCPMseconds <= 9 Then
-            secondsout = "0" & NCPMseconds.ToString
+            secondsOut = "0" & NCPMseconds.ToString
         Else
-            secondsout = NCPMseconds.ToString
+            secondsOut = NCPMseconds.ToString
         End If
         If NCPMminutes >= 0 And NCPMminutes <= 9 Then
             minsOut = "0" & NCPMminutes.ToString
         Else
             minsOut = NCPMminutes.ToString
         End If
-        If NCPMmillis >= 0 And NCPMmillis <= 9 Then
-            millsOut = "0" & NCPMmillis.ToString
+        If NCPMhundredths >= 0 And NCPMhundredths <= 9 Then
+            hundredthsOut = "0" & NCPMhundredths.ToString
         Else
-            millsOut = NCPMmillis.ToString
+            hundredthsOut = NCPMhundredths.ToString
         End If
 
         If NCseconds > 59 Then
-            secondsout = NCPMseconds - 60
+            secondsOut = NCPMseconds - 60
             minsOut = NCPMminutes + 1
         End If
-        Me.LShotClock.Text = "00:" & minsOut & ":" & secondsout & "." & millsOut
+        Me.LShotClock.Text = "00:" & minsOut & ":" & secondsOut & "." & hundredthsOut
     End Sub
 
 
@@ -736,12 +736,10 @@ Public Class RenriRex
     End Sub
 
     Private Sub RemainingClock()
-        Dim millsOut As String
-        Dim secondsout As String
-        Dim minsOut As String
-        ' The names are shifted: millsOut carries seconds, secondsout minutes and minsOut hours,
-        ' so the label reads hh:mm:ss with a fixed ".00". With 75 seconds left it shows
-        ' -00:01:15.00.
+        Dim secondsOut As String
+        Dim minutesOut As String
+        Dim hoursOut As String
+        ' The label reads hh:mm:ss with a fixed ".00". With 75 seconds left it shows -00:01:15.00.
         CDBseconds = countdownBS Mod 60
         CDBminutes = Int(countdownBS / 60)
         CDBhours = CDBminutes / 60
@@ -750,29 +748,29 @@ Public Class RenriRex
             CDBminutes = CDBminutes + 1
         End If
         If CDBseconds >= 0 And CDBseconds <= 9 Then
-            millsOut = "0" & CDBseconds.ToString
+            secondsOut = "0" & CDBseconds.ToString
         Else
-            millsOut = CDBseconds.ToString
+            secondsOut = CDBseconds.ToString
         End If
         If CDBminutes >= 0 And CDBminutes <= 9 Then
-            secondsout = "0" & CDBminutes.ToString
+            minutesOut = "0" & CDBminutes.ToString
         Else
-            secondsout = CDBminutes.ToString
+            minutesOut = CDBminutes.ToString
         End If
         If CDBhours >= 0 And CDBhours <= 9 Then
-            minsOut = "0" & CDBhours.ToString
+            hoursOut = "0" & CDBhours.ToString
         Else
-            minsOut = CDBhours.ToString
+            hoursOut = CDBhours.ToString
         End If
 
         ' The value shown is taken before the decrement, so the display reaches 00:00:00.00 on the
         ' tick that starts the music. With 5 seconds before starting and a 1000 ms interval, the
         ' ticks show -5 through -1 and then zero, about 6 s after Fire.
         countdownBS = countdownBS - 1
-        If minsOut = "00" And secondsout = "00" And millsOut = "00" Then
-            LRemaining.Text = minsOut + ":" + secondsout + ":" + millsOut + ".00"
+        If hoursOut = "00" And minutesOut = "00" And secondsOut = "00" Then
+            LRemaining.Text = hoursOut + ":" + minutesOut + ":" + secondsOut + ".00"
         Else
-            LRemaining.Text = "-" + minsOut + ":" + secondsout + ":" + millsOut + ".00"
+            LRemaining.Text = "-" + hoursOut + ":" + minutesOut + ":" + secondsOut + ".00"
         End If
         If countdownBS < 0 Then
             player.Ctlcontrols.play()
@@ -1060,38 +1058,37 @@ Public Class RenriRex
                 NCPlusMinus = NCPlusMinus - 10
             End If
         End If
-        Dim millsOut As String
-        Dim minsOut As String
-        ' Despite the names, CDBminutes holds whole seconds and CDBmilliseconds holds hundredths.
+        Dim hundredthsOut As String
+        Dim secondsOut As String
         ' An offset of -150 shows as -00:00:01.50.
-        Dim CDBseconds As Integer = NCPlusMinus
-        If CDBseconds < 0 Then
-            CDBseconds = CDBseconds * -1
+        Dim offset As Integer = NCPlusMinus
+        If offset < 0 Then
+            offset = offset * -1
         End If
-        Dim CDBminutes As Integer = Int(CDBseconds / 100) Mod 60
-        Dim CDBmilliseconds As Integer
-        If CDBminutes = 2 Then
-            CDBmilliseconds = 0
+        Dim offsetSeconds As Integer = Int(offset / 100) Mod 60
+        Dim offsetHundredths As Integer
+        If offsetSeconds = 2 Then
+            offsetHundredths = 0
         Else
-            CDBmilliseconds = CDBseconds Mod 100
+            offsetHundredths = offset Mod 100
         End If
-        If CDBminutes >= 0 And CDBminutes <= 9 Then
-            minsOut = "0" & CDBminutes.ToString
+        If offsetSeconds >= 0 And offsetSeconds <= 9 Then
+            secondsOut = "0" & offsetSeconds.ToString
         Else
-            minsOut = CDBminutes.ToString
+            secondsOut = offsetSeconds.ToString
         End If
-        If CDBmilliseconds >= 0 And CDBmilliseconds <= 9 Then
-            millsOut = "0" & CDBmilliseconds.ToString
+        If offsetHundredths >= 0 And offsetHundredths <= 9 Then
+            hundredthsOut = "0" & offsetHundredths.ToString
         Else
-            millsOut = CDBmilliseconds.ToString
+            hundredthsOut = offsetHundredths.ToString
         End If
         If NCseconds > 59 Then
-            minsOut = CDBminutes - 60
+            secondsOut = offsetSeconds - 60
         End If
         If NCPlusMinus < 0 Then
-            LTimeOffset.Text = "-00:00:" + minsOut + "." + millsOut
+            LTimeOffset.Text = "-00:00:" + secondsOut + "." + hundredthsOut
         Else
-            LTimeOffset.Text = "00:00:" + minsOut + "." + millsOut
+            LTimeOffset.Text = "00:00:" + secondsOut + "." + hundredthsOut
         End If
     End Sub
 

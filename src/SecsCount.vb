@@ -118,7 +118,7 @@ Public Class SecsCount
         Dim FlameCodes() As String
         Dim SummaryDB(,) As String
 
-        Dim flamecodes2() As String = arrangeTimes(cues)
+        Dim timesSecs() As String = arrangeTimes(cues)
         ' getFlameCodes sets TotalRows as a side effect, so the ReDim below must follow it.
         FlameCodes = getFlameCodes(cues)
 
@@ -645,15 +645,15 @@ Public Class SecsCount
 
             If x = cha.Length Then Exit For
 
-            For glob As Integer = x To cha.Length - 1
+            For w As Integer = x To cha.Length - 1
                 'find next ","
-                If CStr(cha(glob)) = "," Then
-                    x = glob + 1
+                If CStr(cha(w)) = "," Then
+                    x = w + 1
                     Exit For
                 End If
-                s &= cha(glob)
-                cha(glob) = ""
-                If glob = cha.Length - 1 Then x = glob + 1
+                s &= cha(w)
+                cha(w) = ""
+                If w = cha.Length - 1 Then x = w + 1
             Next
 
             doubletimes(j) = CDbl(s)
@@ -749,7 +749,7 @@ Public Class SecsCount
 
         Dim sr As IO.StreamReader = IO.File.OpenText(FF.FFSCLFilePath)
 
-        For glob As Integer = 0 To 10
+        For i As Integer = 0 To 10
             s = sr.ReadLine
         Next
 
@@ -774,8 +774,8 @@ Public Class SecsCount
         Dim allData(IO.File.ReadAllLines(FF.FFSCLFilePath).Length - 1) As String
         Dim s As String
 
-        For glob As Integer = 0 To allData.Length - 1
-            allData(glob) = readerFile.ReadLine
+        For i As Integer = 0 To allData.Length - 1
+            allData(i) = readerFile.ReadLine
         Next
         allData(10) = "MAXSECS:" & FF.FFMaximumSeconds.ToString
 
