@@ -164,7 +164,6 @@ Public Class Choreography
     ''' </summary>
     Private Sub joinCues(ByVal cue As CueFiring, ByVal cueRep As CueFiring, ByVal pos As Integer)
 
-        Dim ret As CueFiring
         Dim i As Integer
         For i = 0 To 512
             If cueRep.CFMsg(i) <> cue.CFMsg(i) Then
@@ -179,8 +178,7 @@ Public Class Choreography
             End If
         Next
 
-        ret = cueRep
-        cues(pos) = ret
+        cues(pos) = cueRep
         ' The "_Start" suffix is appended on both the Stop and Start paths.
         cues(pos).CFName = cues(pos).CFName & "_" & cue.CFName & "_" & "Start"
     End Sub

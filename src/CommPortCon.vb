@@ -255,8 +255,7 @@ As Integer
     ''' </summary>
     Private Sub disconnectDevice()
         Dim FTmsg As String = "~" & vbLf & Chr(&H1) & vbNullChar & vbNullChar & Chr(&HE7)
-        Dim receivedData As String
-        receivedData = SendReciveMsg(FTmsg)
+        SendReciveMsg(FTmsg)
         FT_Status = FT_Close(FT_Handle)
         If Not FT_Status = FT_OK Then
             Exit Sub
@@ -297,7 +296,6 @@ As Integer
         Dim receivedData As String
         receivedData = SendReciveMsg(FTmsg)
         If receivedData Is Nothing Then Exit Sub
-        Dim text() As Char = receivedData.ToCharArray
 
         Firmware_VersionL = Mid(receivedData, 5, 1)
         Firmware_VersionH = Mid(receivedData, 6, 1)
@@ -324,8 +322,7 @@ As Integer
     End Sub
     Private Sub finalConnection()
         Dim FTmsg As String = "~" & Chr(&H6) & Chr(&H1) & vbNullChar & vbNullChar & Chr(&HE7)
-        Dim receivedData As String
-        receivedData = SendReciveMsg(FTmsg)
+        SendReciveMsg(FTmsg)
     End Sub
     ''' <summary>
     ''' Each character becomes its code in hex followed by a space, so "AB" gives "41 42 ". An empty
@@ -336,7 +333,7 @@ As Integer
         Dim ReturnData As String
         Dim tempData As String
         While Data.Length > 0
-            tempData = Data.Substring(0, 1).ToString
+            tempData = Data.Substring(0, 1)
             tempData = Asc(tempData)
             tempData = Hex(tempData)
             Data = Data.Substring(1, Data.Length - 1)

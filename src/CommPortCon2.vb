@@ -233,7 +233,6 @@ Public Class CommPortCon2
     Private Function FinalConnectionDMX()
 
         Dim pstr_DMX As String
-        Dim pstr_Params As String
         Dim DMXCon As Boolean
 
         DMXCon = False
@@ -245,9 +244,6 @@ Public Class CommPortCon2
         If Not objMSComm.PortOpen Then
             Return False
         End If
-
-        pstr_Params = vbNullChar & vbNullChar & vbNullChar & vbNullChar & vbNullChar ' no params needed for this operation
-
 
         ' Label 6 with a one-byte payload of zero, the same label sendDMXpro uses for channel
         ' data.
@@ -324,7 +320,7 @@ Public Class CommPortCon2
 
         'Check Start of Packet
         If StartString <> SOM Then
-            MsgBox("Bad data received from widget, not start of message: " & buf.ToString)
+            MsgBox("Bad data received from widget, not start of message: " & buf)
             Recieve_Packet = -2
 
             Return Recieve_Packet
@@ -430,7 +426,7 @@ L1:
 
         'Loop through the string one character at a time
         Do While Data.Length > 0
-            Dim IndivChar As String = Data.Substring(0, 1).ToString
+            Dim IndivChar As String = Data.Substring(0, 1)
 
             'Convert character to a ascii code
             IndivChar = Asc(IndivChar)

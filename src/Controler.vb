@@ -20,9 +20,7 @@ Public Class Controler
         ' Order matters: cue times are adjusted first, empty rows are removed next, and the
         ' choreography is sorted last.
         If Chor.ChorModified Then
-            Dim aCues() As CueFiring
-            aCues = Chor.ChorCues
-            FF.modifyTimes(aCues)
+            FF.modifyTimes(Chor.ChorCues)
 
         End If
         If Chor.ChorJoined Then

@@ -190,17 +190,15 @@ Public Class CueFiring
     ''' <param name="channelIDs"></param>
     ''' <remarks></remarks>
     Private Sub generateMsg(ByVal channelIDs() As Integer)
-        Dim equivalence As Integer = 0
         For ii As Integer = 0 To channelIDs.Length - 1 Step 1
             ' A zero channel ID ends the list, and later entries are ignored. For example, {3, 7,
             ' 0, 9} writes slots 3 and 7 only.
             If channelIDs(ii) = 0 Then Exit For
 
-            equivalence = channelIDs(ii)
             ' An intensity outside 0 to 255 throws OverflowException. A channel ID above 512 or
             ' below 0, or an intensities array shorter than the IDs, throws
             ' IndexOutOfRangeException, and the constructor fails.
-            msg(equivalence) = CByte(intensities(ii))
+            msg(channelIDs(ii)) = CByte(intensities(ii))
 
         Next
 

@@ -26,8 +26,8 @@ Public Class CueList
         DGV2.Size = New System.Drawing.Size(sz.Width - 465, 25)
         VScrollBar1.Size = New System.Drawing.Size(17, DGVChannels.Size.Height)
         HScrollBar1.Size = New System.Drawing.Size(DGVChannels.Size.Width, 17)
-        VScrollBar1.Location = CType(New System.Drawing.Size(DGVChannels.Location.X + DGVChannels.Size.Width, 34), System.Drawing.Point)
-        HScrollBar1.Location = CType(New System.Drawing.Size(HScrollBar1.Location.X, DGVChannels.Location.Y + DGVChannels.Size.Height), System.Drawing.Point)
+        VScrollBar1.Location = New System.Drawing.Point(DGVChannels.Location.X + DGVChannels.Size.Width, 34)
+        HScrollBar1.Location = New System.Drawing.Point(HScrollBar1.Location.X, DGVChannels.Location.Y + DGVChannels.Size.Height)
     End Sub
 
     ''' <summary>
@@ -280,6 +280,5 @@ Public Class CueList
 
 
     Private Sub VScrollBar1_Scroll_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles VScrollBar1.MouseWheel
-        Dim k As String = "hola"
     End Sub
 End Class

@@ -143,7 +143,6 @@ Public Class RenriRex
     Private Event ScrollDGV As ScrollDGVEventHandler
     Private Delegate Sub ScrollDGVEventHandler(ByVal DGVNotFiredCues As DataGridView, ByVal scrollEvent As System.Windows.Forms.ScrollEventArgs)
     Private Sub DGVNotFiredCues_Scroll(sender As Object, e As System.Windows.Forms.ScrollEventArgs) Handles DGVNotFiredCues.Scroll
-        Dim s As String = "hello"
     End Sub
 
     ''' <summary>
@@ -386,7 +385,6 @@ Public Class RenriRex
 
     Private Sub PBPlay_Click(sender As System.Object, e As System.EventArgs) Handles PBPlay.Click
         player.Ctlcontrols.play()
-        Dim duration As Double = player.currentMedia.duration
         LState.Text = "Playing"
         Timer1.Interval = 1000
         Timer1.Start()
@@ -774,7 +772,6 @@ Public Class RenriRex
         End If
         If countdownBS < 0 Then
             player.Ctlcontrols.play()
-            Dim duration As Double = player.currentMedia.duration
             If player.status.Contains("Playing") Then
                 playerPlaying = True
             Else
@@ -1193,7 +1190,6 @@ Public Class RenriRex
         ' form. Renaming them changes every check that reads them.
         If BConnection.Text = "Not Connected" Then
             Dim Connection As Boolean
-            Dim Disconnection As Boolean
             If Not pCommPortCon.COMMPortconnected Then
                 pCommPortCon.resetDevice()
                 Connection = pCommPortCon.connect()
@@ -1229,7 +1225,6 @@ Public Class RenriRex
             End If
 
         ElseIf BConnection.Text = "Connected" Then
-            Dim Connection As Boolean
             Dim Disconnection As Boolean
             If pCommPortCon.COMMPortconnected Then
                 Disconnection = pCommPortCon.disconnect()

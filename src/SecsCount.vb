@@ -611,8 +611,7 @@ Public Class SecsCount
                 If pos = -1 Then
                     secs += cues(k).CueTimes(2)
                 Else
-                    Dim time As Double = getTime(cues(k), pos)
-                    secs += time
+                    secs += getTime(cues(k), pos)
                 End If
 
             End If

@@ -56,7 +56,6 @@ Public Class TrackBarExample
     Private Sub BPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BPlay.Click
         player.Ctlcontrols.play()
 
-        Dim time As Double = player.currentMedia.duration
         LState.Text = "Playing"
         Timer1.Interval = 1000
         Timer1.Start()
@@ -100,7 +99,7 @@ Public Class TrackBarExample
     End Sub
     Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         time = TrackBar1.Value
-        player.Ctlcontrols.currentPosition = CType(time, Double)
+        player.Ctlcontrols.currentPosition = time
     End Sub
 
     Dim secs As Integer = 0
