@@ -18,7 +18,7 @@ Public Class CommPortCon2
 
     Const MaxPorts = 16
     ''' <summary>
-    ''' Sized 0 to MaxPorts; SearchPorts fills entries 1 to 16 only.
+    ''' Sized 0 to MaxPorts; SearchPorts fills entries 1 to MaxPorts only.
     ''' </summary>
     Dim Com_Ports(MaxPorts) As Boolean
     Dim Widgets_Found(MaxPorts) As Boolean
@@ -457,7 +457,7 @@ L1:
         On Error Resume Next
         Dim pstr_input As String
         Dim i As Long
-        For i = 1 To 16
+        For i = 1 To MaxPorts
             Com_Ports(i) = False
             Widgets_Found(i) = False
             serial = ""
