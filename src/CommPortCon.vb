@@ -270,7 +270,7 @@ As Integer
         Dim receivedData As String
         receivedData = SendReciveMsg(FTmsg)
         If receivedData Is Nothing Then Exit Sub
-        Dim text() As Char = receivedData.ToCharArray
+        Dim text() As Char
         Dim temp, s1, s2, s3, s4 As String
         ' ToHex leaves a trailing space, so it is trimmed before the "0" padding.
         temp = "0" & Trim(ToHex(Mid(receivedData, 8, 1)))
@@ -371,7 +371,6 @@ As Integer
     ''' 2 * 256 + 1, so the two length bytes are 1 and 2.
     ''' </summary>
     Public Function getDMXMsg() As String
-        Dim frame As String
         Dim intL, intSC As Integer
         Dim msgFC As String = vbNullChar
         Dim msgDMX As String = ""
@@ -393,8 +392,7 @@ As Integer
             intL = intSC
             intH = 0
         End If
-        frame = "~" & Chr(&H6) & Chr(intL) & Chr(intH) & msgFC & msgDMX & Chr(&HE7)
-        Return frame
+        Return "~" & Chr(&H6) & Chr(intL) & Chr(intH) & msgFC & msgDMX & Chr(&HE7)
     End Function
     ''' <summary>
     ''' Returns Nothing on any driver failure and leaves the failing code in FT_Status. A reply with
